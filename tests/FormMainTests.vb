@@ -15,11 +15,9 @@ Public Class FormMainTests
 		Return form
 	End Function
 
-	Private Shared Function Connected() As FormMain
-		Dim form As FormMain = Shown()
+	Private Shared Sub Connect(ByVal form As FormMain)
 		Assert.True(Device.WaitFor(Function() form.Label1.Text = READY), form.Label1.Text)
-		Return form
-	End Function
+	End Sub
 
 	Private Shared Sub Read(ByVal form As FormMain)
 		form.Button1.PerformClick()
@@ -65,7 +63,8 @@ Public Class FormMainTests
 
 	<Fact>
 	Public Sub FindsTheDeviceOnTheNextPorts()
-		Using device As New Device(), form As FormMain = Connected()
+		Using device As New Device(), form As FormMain = Shown()
+			Connect(form)
 			Assert.Equal("/dev/ttyACM0  9600  N-8-1", form.Label2.Text)
 			Assert.True(form.Button1.Enabled)
 		End Using
@@ -73,7 +72,8 @@ Public Class FormMainTests
 
 	<Fact>
 	Public Sub DropsASilentDeviceAndFindsItAgain()
-		Using device As New Device(), form As FormMain = Connected()
+		Using device As New Device(), form As FormMain = Shown()
+			Connect(form)
 			device.SwitchPower()
 			Assert.True(Device.WaitFor(Function() form.Label1.Text.StartsWith("Ricerca dispositivo su "), 20), form.Label1.Text)
 			device.SwitchPower()
@@ -83,17 +83,19 @@ Public Class FormMainTests
 
 	<Fact>
 	Public Sub ReadsTheThreeRows()
-		Using device As New Device("--row0", "1Alfa", "--row1", "2Beta", "--row2", "4"), form As FormMain = Connected()
+		Using device As New Device("--row0", "1Alfa", "--row1", "2Beta", "--row2", "3Gamma"), form As FormMain = Shown()
+			Connect(form)
 			Read(form)
-			Assert.Equal({"Alfa", "Beta", ""}, {form.TextBox1.Text, form.TextBox2.Text, form.TextBox3.Text})
-			Assert.Equal({1, 2, 4}, {form.ComboBox1.SelectedIndex, form.ComboBox2.SelectedIndex, form.ComboBox3.SelectedIndex})
+			Assert.Equal({"Alfa", "Beta", "Gamma"}, {form.TextBox1.Text, form.TextBox2.Text, form.TextBox3.Text})
+			Assert.Equal({1, 2, 3}, {form.ComboBox1.SelectedIndex, form.ComboBox2.SelectedIndex, form.ComboBox3.SelectedIndex})
 			Assert.True(form.TextBox1.Enabled And Not form.TextBox1.ReadOnly And form.ComboBox1.Enabled)
 		End Using
 	End Sub
 
 	<Fact>
 	Public Sub WritesTheThreeRows()
-		Using device As New Device(), form As FormMain = Connected()
+		Using device As New Device(), form As FormMain = Shown()
+			Connect(form)
 			Read(form)
 			form.ComboBox1.SelectedIndex = 1
 			form.TextBox1.Text = "Uno"
@@ -184,7 +186,8 @@ Public Class FormMainTests
 
 	<Fact>
 	Public Sub ANakLeavesTheWriteUnfinishedUntilTheTickAbandonsIt()
-		Using device As New Device(), form As FormMain = Connected()
+		Using device As New Device(), form As FormMain = Shown()
+			Connect(form)
 			device.SwitchPower()
 			Reply(form, "WH0" & Chr(&H6))
 			Reply(form, "WH1" & Chr(&H15))
