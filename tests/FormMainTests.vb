@@ -1,9 +1,9 @@
 Imports System.Reflection
-Imports HeaderManager
 
 ''' <summary>
 ''' The jobs of the program, driven through FormMain's controls with the device stand-in on the
-''' line, then the rules they rest on. There is one line, so no two tests run at once: they stay in this one class.
+''' line, then the rules they rest on. There is one line, so no two tests may run at once: they
+''' stay in this one class.
 ''' </summary>
 Public Class FormMainTests
 
