@@ -631,9 +631,9 @@ Public Class FormMain
 		' selezione di riga precedente
 		maxLen = 24
 		' Example: with 20 characters typed, choosing Double width keeps the first 12 and saves
-		' the last 8 in lastHeaders(t). Choosing Normal again appends them back to 20, unless the
-		' text was edited in between. Appending raises TextChanged, so saved text is restored at
-		' most once.
+		' the last 8 in lastHeaders(t). Choosing Bold keeps them saved, as they would not fit;
+		' choosing Normal again appends them back to 20, unless the text was edited in between.
+		' Appending raises TextChanged, so saved text is restored at most once.
 		If (cmb.SelectedIndex = FORMAT.DOUBLE_WIDTH Or cmb.SelectedIndex = FORMAT.BOLD) Then
 			maxLen = 12
 		End If
@@ -649,7 +649,7 @@ Public Class FormMain
 			ctl.Text = ctl.Text.Substring(0, maxLen)
 			lastHeaders(t) = newHeader
 
-		Else
+		ElseIf (ctl.Text.Length + lastHeaders(t).Length <= maxLen) Then
 			' Non c'è testo; carica quello precedentemente immesso, se c'è
 			ctl.Text &= lastHeaders(t)
 		End If
@@ -849,6 +849,8 @@ Public Class FormMain
 			TimerApplication.Start()
 
 		End If
+
+		aForm.Dispose()
 
 	End Sub
 

@@ -117,6 +117,8 @@ Public Class FormMainTests
 			form.ComboBox1.SelectedIndex = 2
 			Assert.Equal("ABCDEFGHIJKL", form.TextBox1.Text)
 			Assert.Equal(12, form.TextBox1.MaxLength)
+			form.ComboBox1.SelectedIndex = 3
+			Assert.Equal("ABCDEFGHIJKL", form.TextBox1.Text)
 			form.ComboBox1.SelectedIndex = 1
 			Assert.Equal("ABCDEFGHIJKLMNOPQRST", form.TextBox1.Text)
 			Assert.Equal(24, form.TextBox1.MaxLength)
