@@ -449,7 +449,6 @@ Public Class FormMain
 
 				' Annulla il contatore di controllo della connessione
 				checkConnectionCounter = 0
-				Exit Select
 
 			Case STATUS.CONNECTED, STATUS.RECEIVED, STATUS.STORED
 
@@ -469,7 +468,6 @@ Public Class FormMain
 
 				' Annulla il contatore di attesa
 				waitingCounter = 0
-				Exit Select
 
 			' CONNECTING, RECEIVING and STORING land here. A read or write that gets no reply for
 			' three ticks is abandoned on the fourth.
@@ -483,7 +481,6 @@ Public Class FormMain
 					' Per ora non fa nulla piu'
 					waitingCounter += 1
 				End If
-				Exit Select
 
 		End Select
 
@@ -673,10 +670,6 @@ Public Class FormMain
 	''' <param name="e"></param>
 	''' <remarks></remarks>
 	Private Sub TextBox_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged, TextBox2.TextChanged, TextBox3.TextChanged
-
-		Dim currControl As Control
-
-		currControl = Me.ActiveControl
 
 		' Determina la posizione
 		Select Case True
