@@ -282,7 +282,7 @@ Public Class FormMain
 							If IsNumeric(data.Substring(4, 1)) Then
 								form = data.Substring(4, 1)
 
-								If form <= 4 Then
+								If form <= FORMAT.NONE Then
 
 									' Aggiorna quadro controllo
 									SetStatus(STATUS.RECEIVING)
@@ -827,9 +827,8 @@ Public Class FormMain
 						SerialPort.DataBits = 8
 				End Select
 
-				' FORMAT.NORMAL is 0 here, so index 0 gives one stop bit and any other index two.
 				Select Case stops
-					Case FORMAT.NORMAL
+					Case 0
 						SerialPort.StopBits = StopBits.One
 					Case Else
 						SerialPort.StopBits = StopBits.Two
