@@ -350,8 +350,8 @@ Public Class FormMain
 						If row < 2 Then
 
 							' Breve attesa prima dell'invio della riga successiva
-							Dim tmr As DateTime = Now.AddMilliseconds(200)
-							Do While tmr > Now
+							Dim resumeTime As DateTime = Now.AddMilliseconds(200)
+							Do While resumeTime > Now
 								Application.DoEvents()
 							Loop
 
@@ -530,7 +530,7 @@ Public Class FormMain
 		Dim data As String
 		Dim ctl As TextBox
 		Dim cmb As ComboBox
-		Dim ss As String
+		Dim checksumDigits As String
 
 		' Rows outside 0 to 2 send nothing.
 		If row >= 0 And row < 3 Then
@@ -550,8 +550,8 @@ Public Class FormMain
 			' Example: row 0, Normal, "ABC" gives "WH00ABC" plus 21 spaces. The frame is STX,
 			' payload, ETX, two checksum characters, EOT.
 			data = "WH" & row & cmb.SelectedIndex & ctl.Text.PadRight(24)
-			ss = Checksum(data)
-			SerialPort.Write(Chr(&H2) & data & Chr(&H3) & ss & Chr(&H4))
+			checksumDigits = Checksum(data)
+			SerialPort.Write(Chr(&H2) & data & Chr(&H3) & checksumDigits & Chr(&H4))
 		End If
 
 	End Sub
@@ -565,8 +565,8 @@ Public Class FormMain
 	Private Function Checksum(ByVal check As String) As String
 
 		Dim sum As Integer
-		Dim c1 As Integer
-		Dim c2 As Integer
+		Dim lowDigit As Integer
+		Dim highDigit As Integer
 
 		sum = &H0
 		' XOR of the character codes of the payload only; STX, ETX and EOT are not included.
@@ -577,20 +577,20 @@ Public Class FormMain
 
 		' Each nibble becomes an uppercase hex digit. Values 0 to 9 map to "0" to "9"; 10 to 15
 		' land past "9", and adding 7 moves them to "A" to "F".
-		c1 = (sum And &HF) + &H30
-		If c1 > &H39 Then
-			c1 += 7
+		lowDigit = (sum And &HF) + &H30
+		If lowDigit > &H39 Then
+			lowDigit += 7
 		End If
 
 		' The mask keeps a multiple of 16, so the division is exact. Bits above the low byte never
 		' reach the result.
-		c2 = (sum And &HF0) / &H10 + &H30
-		If c2 > &H39 Then
-			c2 += 7
+		highDigit = (sum And &HF0) / &H10 + &H30
+		If highDigit > &H39 Then
+			highDigit += 7
 		End If
 
 		' The high nibble comes first.
-		Return Chr(c2) & Chr(c1)
+		Return Chr(highDigit) & Chr(lowDigit)
 
 	End Function
 
@@ -602,7 +602,7 @@ Public Class FormMain
 	''' <remarks></remarks>
 	Private Sub ComboBox_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, ComboBox3.SelectedIndexChanged
 
-		Dim t As Integer
+		Dim row As Integer
 		Dim ctl As TextBox
 		Dim cmb As ComboBox
 		Dim maxLen As Integer
@@ -613,22 +613,22 @@ Public Class FormMain
 			Case sender Is ComboBox2
 				ctl = TextBox2
 				cmb = ComboBox2
-				t = 1
+				row = 1
 			Case sender Is ComboBox3
 				ctl = TextBox3
 				cmb = ComboBox3
-				t = 2
+				row = 2
 			Case Else
 				ctl = TextBox1
 				cmb = ComboBox1
-				t = 0
+				row = 0
 		End Select
 
 		' Se il controllo non contiene il massimo numero di caratteri, aggiunge gli ultimi della
 		' selezione di riga precedente
 		maxLen = 24
 		' Example: with 20 characters typed, choosing Double width keeps the first 12 and saves
-		' the last 8 in lastHeaders(t). Choosing Bold keeps them saved, as they would not fit;
+		' the last 8 in lastHeaders(row). Choosing Bold keeps them saved, as they would not fit;
 		' choosing Normal again appends them back to 20, unless the text was edited in between.
 		' Appending raises TextChanged, so saved text is restored at most once.
 		If (cmb.SelectedIndex = FORMAT.DOUBLE_WIDTH Or cmb.SelectedIndex = FORMAT.BOLD) Then
@@ -641,14 +641,14 @@ Public Class FormMain
 			' C'è troppo testo; lo toglie dalla mappa di schermo e lo salva
 			newHeader = ctl.Text.Substring(maxLen, ctl.Text.Length - maxLen)
 			' The text is cut before the overflow is stored, because setting Text raises
-			' TextChanged, which empties lastHeaders(t). In the other order the saved overflow
+			' TextChanged, which empties lastHeaders(row). In the other order the saved overflow
 			' would be lost at once.
 			ctl.Text = ctl.Text.Substring(0, maxLen)
-			lastHeaders(t) = newHeader
+			lastHeaders(row) = newHeader
 
-		ElseIf (ctl.Text.Length + lastHeaders(t).Length <= maxLen) Then
+		ElseIf (ctl.Text.Length + lastHeaders(row).Length <= maxLen) Then
 			' Non c'è testo; carica quello precedentemente immesso, se c'è
-			ctl.Text &= lastHeaders(t)
+			ctl.Text &= lastHeaders(row)
 		End If
 
 		' Cambiamento della capacità del controllo
