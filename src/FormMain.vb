@@ -209,7 +209,7 @@ Public Class FormMain
 	Private Sub UpdateHeaders(ByVal data As String)
 
 		Dim row As Integer
-		Dim form As Integer
+		Dim rowFormat As Integer
 		Dim modelID As String
 		Dim ctl As TextBox
 		Dim cmb As ComboBox
@@ -280,9 +280,9 @@ Public Class FormMain
 
 							' Determina il formato della riga
 							If IsNumeric(data.Substring(4, 1)) Then
-								form = data.Substring(4, 1)
+								rowFormat = data.Substring(4, 1)
 
-								If form <= FORMAT.NONE Then
+								If rowFormat <= FORMAT.NONE Then
 
 									' Aggiorna quadro controllo
 									SetStatus(STATUS.RECEIVING)
@@ -301,7 +301,7 @@ Public Class FormMain
 									End Select
 
 									' Lunghezza del testo in base al formato
-									Select Case form
+									Select Case rowFormat
 										Case FORMAT.DOUBLE_WIDTH
 											maxLen = 12
 										Case FORMAT.BOLD
@@ -314,7 +314,7 @@ Public Class FormMain
 									' trims the old text and sets MaxLength. The received text
 									' then overwrites it and clears the saved overflow for this
 									' row.
-									cmb.SelectedIndex = form
+									cmb.SelectedIndex = rowFormat
 									ctl.Text = data.Substring(5, maxLen).TrimEnd(" "c)
 									ctl.SelectionStart = ctl.TextLength
 
@@ -394,8 +394,8 @@ Public Class FormMain
 				SetStatus(STATUS.CONNECTING)
 
 				portsList = New List(Of String)
-				For Each stringName As String In My.Computer.Ports.SerialPortNames
-					portsList.Add(stringName)
+				For Each portName As String In My.Computer.Ports.SerialPortNames
+					portsList.Add(portName)
 				Next
 
 				' Imposta la porta
@@ -716,7 +716,7 @@ Public Class FormMain
 		Dim parityIndex As Integer
 		Dim bits As Integer
 		Dim stops As Integer
-		Dim aForm As FormSettings
+		Dim settingsForm As FormSettings
 
 
 		' Precedenti impostazioni di comunicazione
@@ -765,22 +765,22 @@ Public Class FormMain
 		End Select
 
 		' Imposta la finestra di dialogo
-		aForm = New FormSettings()
-		aForm.ComboBox1.SelectedIndex = baudrate
-		aForm.ComboBox2.SelectedIndex = parityIndex
-		aForm.ComboBox3.SelectedIndex = bits
-		aForm.ComboBox4.SelectedIndex = stops
+		settingsForm = New FormSettings()
+		settingsForm.ComboBox1.SelectedIndex = baudrate
+		settingsForm.ComboBox2.SelectedIndex = parityIndex
+		settingsForm.ComboBox3.SelectedIndex = bits
+		settingsForm.ComboBox4.SelectedIndex = stops
 
 		' Mostra il form
-		aForm.ShowDialog()
+		settingsForm.ShowDialog()
 
-		If aForm.DialogResult = Windows.Forms.DialogResult.OK Then
+		If settingsForm.DialogResult = Windows.Forms.DialogResult.OK Then
 
 			' Cambiamento dei parametri di comunicazione
-			baudrate = aForm.ComboBox1.SelectedIndex
-			parityIndex = aForm.ComboBox2.SelectedIndex
-			bits = aForm.ComboBox3.SelectedIndex
-			stops = aForm.ComboBox4.SelectedIndex
+			baudrate = settingsForm.ComboBox1.SelectedIndex
+			parityIndex = settingsForm.ComboBox2.SelectedIndex
+			bits = settingsForm.ComboBox3.SelectedIndex
+			stops = settingsForm.ComboBox4.SelectedIndex
 
 			' Si prepara ad impostare la comunicazione
 			TimerApplication.Stop()
@@ -842,7 +842,7 @@ Public Class FormMain
 
 		End If
 
-		aForm.Dispose()
+		settingsForm.Dispose()
 
 	End Sub
 
